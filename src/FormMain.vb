@@ -7,7 +7,7 @@ Public Class FormMain
     Dim RateList As New ArrayList()
     Dim NodePlaceList As New ArrayList()
     Dim CDone As Boolean = False
-    Dim messagelabel As New Label
+    Dim messagelabel As New System.Windows.Forms.Label
     Dim ABCSum As Double
     Dim ConvSum As Double
     Dim hierarchychanged As Boolean = True
@@ -244,15 +244,15 @@ Public Class FormMain
     End Sub
     Public Function MakeSurveyItem(ByVal left As String, ByVal right As String, ByVal place As Integer) As System.Windows.Forms.Panel
         Dim xpanel As Panel
-        Dim xlabelleft As Label
+        Dim xlabelleft As System.Windows.Forms.Label
         Dim xradio1, xradio2, xradio3, xradio4, xradio5, xradio6, xradio7, xradio8, xradio9 As RadioButton
-        Dim xlabelright As Label
+        Dim xlabelright As System.Windows.Forms.Label
         Dim reference As Point
         Dim maxrate As TextBox
 
         xpanel = New Panel
-        xlabelleft = New Label
-        xlabelright = New Label
+        xlabelleft = New System.Windows.Forms.Label
+        xlabelright = New System.Windows.Forms.Label
 
         maxrate = New TextBox
 
@@ -479,7 +479,7 @@ Public Class FormMain
             TabPage2.Controls.Add(Button11)
             TabPage2.Controls.Add(messagelabel)
             If node.GetNodeCount(True) = 0 Then
-                Dim xlabel As New Label
+                Dim xlabel As New System.Windows.Forms.Label
                 xlabel.Location = New Point(3, 3)
                 xlabel.AutoSize = True
                 xlabel.Text = Split(TreeView2.SelectedNode.Text, "=")(0) + ":"
