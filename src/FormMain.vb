@@ -353,8 +353,9 @@ Public Class FormMain
 
         Return xpanel
     End Function
-    Private Sub TabPage2_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabPage2.Enter
+    Private Sub TabPage2_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.Selected
         ' Enters the pairweise survey
+        If TabControl1.SelectedTab IsNot TabPage2 Then Exit Sub
         Label1.Visible = True
         TabPage2.Controls.Clear()
         TabPage2.Controls.Add(Button6)

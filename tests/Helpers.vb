@@ -1,0 +1,69 @@
+' Test helpers: show the main form, answer its modal dialogs as a user would, fill in its survey rows.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+Friend Module Helpers
+
+    Friend Function ShowMain() As FormMain
+        Dim f As New FormMain()
+        f.Show()
+        Return f
+    End Function
+
+    ' Runs a job; each modal dialog that it opens gets the next answer typed into its text box and is confirmed
+    ' (Nothing presses Cancel). Returns what each dialog said: its caption, then its message or labels.
+    Friend Function Answer(ByVal job As Action, ByVal ParamArray answers() As String) As List(Of String)
+        Dim said As New List(Of String)
+        Dim pending As New Queue(Of String)(answers)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick,
+            Sub()
+                Dim dialog As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal)
+                If dialog Is Nothing Then Return
+                t.Stop()
+                Dim message = dialog.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Dim text As String = dialog.Text & ": " & If(message Is Nothing, "", message.GetValue(dialog))
+                Dim reply As String = If(pending.Count > 0, pending.Dequeue(), "")
+                For Each c As Control In dialog.Controls
+                    If TypeOf c Is Label Then text &= c.Text & " "
+                    If TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown) Then c.Text = reply
+                Next
+                said.Add(text)
+                CType(If(reply Is Nothing, dialog.CancelButton, dialog.AcceptButton), Button).PerformClick()
+                t.Start()
+            End Sub
+        t.Start()
+        Try
+            job()
+        Finally
+            t.Dispose()
+        End Try
+        Return said
+    End Function
+
+    ' Opens the Pairwise Comparison tab as a user would.
+    Friend Sub OpenSurvey(ByVal f As FormMain)
+        f.TabControl1.SelectedTab = f.TabPage2
+    End Sub
+
+    ' Selects the node of TreeView2 at path ("Goal", "Goal/Cost", ...), clicks the named radio button in each row, saves.
+    Friend Function Survey(ByVal f As FormMain, ByVal path As String, ByVal ParamArray radios() As String) As List(Of String)
+        f.TreeView2.SelectedNode = Find(f.TreeView2, path)
+        Dim rows = f.TabPage2.Controls.OfType(Of Panel)().ToList()
+        For i As Integer = 0 To radios.Length - 1
+            Dim radio = CType(rows(i).Controls(radios(i)), RadioButton)
+            radio.Select()
+            radio.Checked = True
+        Next
+        Return Answer(Sub() f.Button6.PerformClick())
+    End Function
+
+    Friend Function Find(ByVal tree As TreeView, ByVal path As String) As TreeNode
+        Dim nodes = tree.Nodes
+        Dim node As TreeNode = Nothing
+        For Each part In path.Split("/"c)
+            node = nodes.Cast(Of TreeNode)().First(Function(n) Split(n.Text, "=")(0) = part)
+            nodes = node.Nodes
+        Next
+        Return node
+    End Function
+End Module

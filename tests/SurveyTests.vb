@@ -1,0 +1,14 @@
+Public Class SurveyTests
+    <Fact>
+    Public Sub SaveComparisonWeighsCriteriaAndSavesGoal()
+        Using f = ShowMain()
+            OpenSurvey(f)
+            Dim said = Survey(f, "Goal", "L3", "L5", "R3")
+            Assert.Empty(said)
+            Dim goal = f.TreeView2.Nodes(0)
+            Assert.Equal({"Cost=   (0.623)", "Time=   (0.138)", "Quality=   (0.239)"}, goal.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+            Assert.Equal(Drawing.Color.Red, goal.ForeColor)
+            Assert.Contains(f.TabPage2.Controls.OfType(Of Label)(), Function(l) l.Text.StartsWith("'Goal' saved."))
+        End Using
+    End Sub
+End Class
