@@ -45,14 +45,15 @@ Friend Module Helpers
         f.TabControl1.SelectedTab = f.TabPage2
     End Sub
 
-    ' Selects the node of TreeView2 at path ("Goal", "Goal/Cost", ...), clicks the named radio button in each row, saves.
+    ' Selects the node of TreeView2 at path ("Goal", "Goal/Cost", ...), answers each row, saves: an answer that
+    ' names a radio button ("1", "L3", "R5", ...) clicks it, any other is typed into the row's ManualRate box.
     Friend Function Survey(ByVal f As FormMain, ByVal path As String, ByVal ParamArray radios() As String) As List(Of String)
         f.TreeView2.SelectedNode = Find(f.TreeView2, path)
         Dim rows = f.TabPage2.Controls.OfType(Of Panel)().ToList()
         For i As Integer = 0 To radios.Length - 1
-            Dim radio = CType(rows(i).Controls(radios(i)), RadioButton)
-            radio.Select()
-            radio.Checked = True
+            Dim target As Control = If(rows(i).Controls(radios(i)), rows(i).Controls("ManualRate"))
+            target.Select()
+            If TypeOf target Is RadioButton Then CType(target, RadioButton).Checked = True Else target.Text = radios(i)
         Next
         Return Answer(Sub() f.Button6.PerformClick())
     End Function

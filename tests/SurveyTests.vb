@@ -11,4 +11,15 @@ Public Class SurveyTests
             Assert.Contains(f.TabPage2.Controls.OfType(Of Label)(), Function(l) l.Text.StartsWith("'Goal' saved."))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TypedRateIsSavedFromTheManualRateBoxLeftOfTheTree()
+        Using f = ShowMain()
+            OpenSurvey(f)
+            Survey(f, "Goal", "4", "L3", "R5")
+            Assert.Equal({"Cost=   (0.582)", "Time=   (0.102)", "Quality=   (0.316)"}, f.TreeView2.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+            Dim box = f.TabPage2.Controls.OfType(Of Panel)().First().Controls("ManualRate")
+            Assert.True(box.RectangleToScreen(box.ClientRectangle).Right <= f.TreeView2.RectangleToScreen(f.TreeView2.ClientRectangle).Left)
+        End Using
+    End Sub
 End Class
