@@ -454,8 +454,8 @@ Public Class FormMain
                         RateList.RemoveAt(ext)
 
                     End If
-                    If RadioButtonLists.ContainsKey(TreeView1.SelectedNode.Parent.Name) Then
-                        RadioButtonLists.Remove(TreeView1.SelectedNode.Parent.Name)
+                    If RadioButtonLists.ContainsKey(TreeView2.Nodes(0).Nodes(rcounter).Name) Then
+                        RadioButtonLists.Remove(TreeView2.Nodes(0).Nodes(rcounter).Name)
 
                     End If
                     TreeView2.Nodes(0).Nodes(rcounter).Nodes(0).Remove()

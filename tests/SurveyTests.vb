@@ -22,4 +22,16 @@ Public Class SurveyTests
             Assert.True(box.RectangleToScreen(box.ClientRectangle).Right <= f.TreeView2.RectangleToScreen(f.TreeView2.ClientRectangle).Left)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub CriterionWithOneSubCriterionBecomesALeaf()
+        Dim file = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(file, "Cost, Direct Costs" & vbCrLf & "Time, Construction Time, Traffic Delay" & vbCrLf)
+        Using f = ShowMain()
+            Answer(Sub() f.Button5.PerformClick(), file)
+            OpenSurvey(f)
+            Assert.Equal(0, Find(f.TreeView2, "Goal/Cost").Nodes.Count)
+            Assert.Equal(2, Find(f.TreeView2, "Goal/Time").Nodes.Count)
+        End Using
+    End Sub
 End Class
