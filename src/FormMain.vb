@@ -1270,6 +1270,9 @@ Public Class FormMain
                 Dim pFS2 As FileStream = New FileStream(placestring + "R", FileMode.Open)
                 Dim pFormatter As BinaryFormatter = New BinaryFormatter
                 NodePlaceList = DirectCast(pFormatter.Deserialize(pFS), ArrayList)
+                For Each savednode As TreeNode In NodePlaceList
+                    savednode.Name = Split(savednode.Text, "=")(0)
+                Next
                 RateList = DirectCast(pFormatter.Deserialize(pFS2), ArrayList)
 
                 pFS.Close()

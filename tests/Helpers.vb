@@ -58,6 +58,17 @@ Friend Module Helpers
         Return Answer(Sub() f.Button6.PerformClick())
     End Function
 
+    ' Answers the whole default hierarchy: Goal, each criterion, and each sub-criterion's two alternatives.
+    Friend Sub SurveyAll(ByVal f As FormMain)
+        Survey(f, "Goal", "L3", "L5", "R3")
+        For Each criterion In {"Cost", "Time", "Quality"}
+            Survey(f, "Goal/" & criterion, "L3")
+            For Each leaf As TreeNode In Find(f.TreeView2, "Goal/" & criterion).Nodes
+                Survey(f, "Goal/" & criterion & "/" & Split(leaf.Text, "=")(0), If(leaf.Index = 0, "L5", "R7"))
+            Next
+        Next
+    End Sub
+
     Friend Function Find(ByVal tree As TreeView, ByVal path As String) As TreeNode
         Dim nodes = tree.Nodes
         Dim node As TreeNode = Nothing
