@@ -9,8 +9,8 @@ Friend Module Helpers
         Return f
     End Function
 
-    ' Runs a job; each modal dialog that it opens gets the next answer typed into its text box and is confirmed
-    ' (Nothing presses Cancel). Returns what each dialog said: its caption, then its message or labels.
+    ' Runs a job; each modal dialog that it opens gets the next answer typed into its text box and is confirmed.
+    ' Returns what each dialog said: its caption, then its message or labels.
     Friend Function Answer(ByVal job As Action, ByVal ParamArray answers() As String) As List(Of String)
         Dim said As New List(Of String)
         Dim pending As New Queue(Of String)(answers)
@@ -24,11 +24,11 @@ Friend Module Helpers
                 Dim text As String = dialog.Text & ": " & If(message Is Nothing, "", message.GetValue(dialog))
                 Dim reply As String = If(pending.Count > 0, pending.Dequeue(), "")
                 For Each c As Control In dialog.Controls
-                    If TypeOf c Is Label Then text &= c.Text & " "
+                    If TypeOf c Is Label Then text = (text & " " & c.Text).Replace(":  ", ": ")
                     If TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown) Then c.Text = reply
                 Next
                 said.Add(text)
-                CType(If(reply Is Nothing, dialog.CancelButton, dialog.AcceptButton), Button).PerformClick()
+                CType(dialog.AcceptButton, Button).PerformClick()
                 t.Start()
             End Sub
         t.Start()

@@ -8,7 +8,17 @@ Public Class SurveyTests
             Dim goal = f.TreeView2.Nodes(0)
             Assert.Equal({"Cost=   (0.623)", "Time=   (0.138)", "Quality=   (0.239)"}, goal.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
             Assert.Equal(Drawing.Color.Red, goal.ForeColor)
-            Assert.Contains(f.TabPage2.Controls.OfType(Of Label)(), Function(l) l.Text.StartsWith("'Goal' saved."))
+            Assert.Contains(f.TabPage2.Controls.OfType(Of Label)(), Function(l) l.Text = "'Goal' saved." & vbCrLf & " CR= 0.373")
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub AnUnansweredRowIsRefused()
+        Using f = ShowMain()
+            OpenSurvey(f)
+            Assert.Equal({"Error: Survey list is not complete yet."}, Survey(f, "Goal", "L3", "L5"))
+            Assert.Equal("Cost", f.TreeView2.Nodes(0).Nodes(0).Text)
+            Assert.NotEqual(Drawing.Color.Red, f.TreeView2.Nodes(0).ForeColor)
         End Using
     End Sub
 
