@@ -69,6 +69,11 @@ Friend Module Helpers
         Next
     End Sub
 
+    ' The texts of a node's children, in order.
+    Friend Function ChildTexts(ByVal node As TreeNode) As IEnumerable(Of String)
+        Return node.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text)
+    End Function
+
     Friend Function Find(ByVal tree As TreeView, ByVal path As String) As TreeNode
         Dim nodes = tree.Nodes
         Dim node As TreeNode = Nothing

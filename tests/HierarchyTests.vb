@@ -7,7 +7,7 @@ Public Class HierarchyTests
             Assert.Equal("Budget", f.TreeView1.Nodes(0).Nodes(0).Nodes(2).Text)
             f.TreeView1.SelectedNode = Find(f.TreeView1, "Goal/Cost/Direct Costs")
             Assert.Empty(Answer(Sub() f.Button2.PerformClick()))
-            Assert.Equal({"Indirect Costs", "Budget"}, Find(f.TreeView1, "Goal/Cost").Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+            Assert.Equal({"Indirect Costs", "Budget"}, ChildTexts(Find(f.TreeView1, "Goal/Cost")))
         End Using
     End Sub
 
@@ -56,7 +56,7 @@ Public Class HierarchyTests
         End Using
         Using f = ShowMain()
             Answer(Sub() f.LoadHierarchyToolStripMenuItem.PerformClick(), file)
-            Assert.Equal({"Durability"}, Find(f.TreeView1, "Goal/Quality").Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+            Assert.Equal({"Durability"}, ChildTexts(Find(f.TreeView1, "Goal/Quality")))
         End Using
     End Sub
 
@@ -66,7 +66,7 @@ Public Class HierarchyTests
             Find(f.TreeView1, "Goal/Time").Checked = False
             Find(f.TreeView1, "Goal/Cost/Direct Costs").Checked = False
             OpenSurvey(f)
-            Assert.Equal({"Cost", "Quality"}, f.TreeView2.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+            Assert.Equal({"Cost", "Quality"}, ChildTexts(f.TreeView2.Nodes(0)))
             Assert.Equal(0, Find(f.TreeView2, "Goal/Cost").Nodes.Count)
             f.TabControl1.SelectedTab = f.TabPage1
             f.Button8.PerformClick()

@@ -23,7 +23,7 @@ Public Class RuleTests
                 rows(2).Controls("ManualRate").Text = unusable
                 CType(rows(2).Controls("L3"), RadioButton).Checked = True
                 Assert.Empty(Answer(Sub() f.Button6.PerformClick()))
-                Assert.Equal({"Cost=   (0.332)", "Time=   (0.279)", "Quality=   (0.389)"}, f.TreeView2.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+                Assert.Equal({"Cost=   (0.332)", "Time=   (0.279)", "Quality=   (0.389)"}, ChildTexts(f.TreeView2.Nodes(0)))
             Next
         End Using
     End Sub

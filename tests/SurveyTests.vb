@@ -6,7 +6,7 @@ Public Class SurveyTests
             Dim said = Survey(f, "Goal", "L3", "L5", "R3")
             Assert.Empty(said)
             Dim goal = f.TreeView2.Nodes(0)
-            Assert.Equal({"Cost=   (0.623)", "Time=   (0.138)", "Quality=   (0.239)"}, goal.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+            Assert.Equal({"Cost=   (0.623)", "Time=   (0.138)", "Quality=   (0.239)"}, ChildTexts(goal))
             Assert.Equal(Drawing.Color.Red, goal.ForeColor)
             Assert.Contains(f.TabPage2.Controls.OfType(Of Label)(), Function(l) l.Text = "'Goal' saved." & vbCrLf & " CR= 0.373")
         End Using
@@ -27,7 +27,7 @@ Public Class SurveyTests
         Using f = ShowMain()
             OpenSurvey(f)
             Survey(f, "Goal", "4", "L3", "R5")
-            Assert.Equal({"Cost=   (0.582)", "Time=   (0.102)", "Quality=   (0.316)"}, f.TreeView2.Nodes(0).Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text))
+            Assert.Equal({"Cost=   (0.582)", "Time=   (0.102)", "Quality=   (0.316)"}, ChildTexts(f.TreeView2.Nodes(0)))
             Dim box = f.TabPage2.Controls.OfType(Of Panel)().First().Controls("ManualRate")
             Assert.True(box.RectangleToScreen(box.ClientRectangle).Right <= f.TreeView2.RectangleToScreen(f.TreeView2.ClientRectangle).Left)
         End Using
