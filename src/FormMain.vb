@@ -23,6 +23,10 @@ Public Class FormMain
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
 
         ' Remove button
+        If TreeView1.SelectedNode Is Nothing OrElse TreeView1.SelectedNode.Level = 0 Then
+            MsgBox("Operation is not permitted.", , "Error")
+            Exit Sub
+        End If
         hierarchychanged = True
         Dim numtoremove As Boolean
         Dim templist As New ArrayList()

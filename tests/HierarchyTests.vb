@@ -14,14 +14,20 @@ Public Class HierarchyTests
     <Fact>
     Public Sub EditingRefusesNoSelectionAFourthLevelAndRemovingTheGoal()
         Using f = ShowMain()
+            OpenSurvey(f)
+            Survey(f, "Goal", "L3", "L5", "R3")
+            f.TabControl1.SelectedTab = f.TabPage1
             f.TreeView1.SelectedNode = Nothing
             Assert.Equal({"Error: Please select a node first."}, Answer(Sub() f.Button1.PerformClick(), "X"))
+            Assert.Equal({"Error: Operation is not permitted."}, Answer(Sub() f.Button2.PerformClick()))
             f.TreeView1.SelectedNode = Find(f.TreeView1, "Goal/Time/Traffic Delay")
             Assert.Equal({"Error: Four-Level hierarchies are not supported in this version."}, Answer(Sub() f.Button1.PerformClick(), "X"))
             f.TreeView1.SelectedNode = f.TreeView1.Nodes(0)
             Assert.Equal({"Error: Operation is not permitted."}, Answer(Sub() f.Button2.PerformClick()))
             Assert.Equal(1, f.TreeView1.Nodes.Count)
             Assert.Equal(0, Find(f.TreeView1, "Goal/Time/Traffic Delay").Nodes.Count)
+            OpenSurvey(f)
+            Assert.Equal(Drawing.Color.Red, f.TreeView2.Nodes(0).ForeColor)
         End Using
     End Sub
 
