@@ -864,11 +864,11 @@ Public Class FormMain
                 ' If this node is the lowest in the tree
                 If SliceVar.GetNodeCount(True) = 0 Then
                     If SliceVar.Level = 2 Then
-                        ABCSum = ABCSum + ((PrioritizeMatrix(ListToMatrix(RateList.Item(cycle), SliceVar)))(0)) * CDbl(SliceVar.Text.Substring(SliceVar.Text.IndexOf("0"), 5)) * CDbl(SliceVar.Parent.Text.Substring(SliceVar.Parent.Text.IndexOf("0"), 5))
-                        ConvSum = ConvSum + ((PrioritizeMatrix(ListToMatrix(RateList.Item(cycle), SliceVar)))(1)) * CDbl(SliceVar.Text.Substring(SliceVar.Text.IndexOf("0"), 5)) * CDbl(SliceVar.Parent.Text.Substring(SliceVar.Parent.Text.IndexOf("0"), 5))
+                        ABCSum = ABCSum + ((PrioritizeMatrix(ListToMatrix(RateList.Item(cycle), SliceVar)))(0)) * CDbl(SliceVar.Text.Substring(SliceVar.Text.LastIndexOf("(") + 1, 5)) * CDbl(SliceVar.Parent.Text.Substring(SliceVar.Parent.Text.LastIndexOf("(") + 1, 5))
+                        ConvSum = ConvSum + ((PrioritizeMatrix(ListToMatrix(RateList.Item(cycle), SliceVar)))(1)) * CDbl(SliceVar.Text.Substring(SliceVar.Text.LastIndexOf("(") + 1, 5)) * CDbl(SliceVar.Parent.Text.Substring(SliceVar.Parent.Text.LastIndexOf("(") + 1, 5))
                     ElseIf SliceVar.Level = 1 Then
-                        ABCSum = ABCSum + ((PrioritizeMatrix(ListToMatrix(RateList.Item(cycle), SliceVar)))(0)) * CDbl(SliceVar.Text.Substring(SliceVar.Text.IndexOf("0"), 5))
-                        ConvSum = ConvSum + ((PrioritizeMatrix(ListToMatrix(RateList.Item(cycle), SliceVar)))(1)) * CDbl(SliceVar.Text.Substring(SliceVar.Text.IndexOf("0"), 5))
+                        ABCSum = ABCSum + ((PrioritizeMatrix(ListToMatrix(RateList.Item(cycle), SliceVar)))(0)) * CDbl(SliceVar.Text.Substring(SliceVar.Text.LastIndexOf("(") + 1, 5))
+                        ConvSum = ConvSum + ((PrioritizeMatrix(ListToMatrix(RateList.Item(cycle), SliceVar)))(1)) * CDbl(SliceVar.Text.Substring(SliceVar.Text.LastIndexOf("(") + 1, 5))
                     End If
 
                 End If
@@ -885,14 +885,14 @@ Public Class FormMain
                 For counter = 0 To TreeView2.Nodes(0).Nodes.Count - 1
 
                     header = header + TreeView2.Nodes(0).Nodes(counter).Name + ": " + vbCrLf
-                    header = header + Alt1 + ": " + CStr(CDbl(Format(ABCSum * CDbl(TreeView2.Nodes(0).Nodes(counter).Text.Substring(TreeView2.Nodes(0).Nodes(counter).Text.IndexOf("0"), 5)), "0.000")) * 100) + vbTab
-                    header = header + Alt2 + ": " + CStr(CDbl(Format(ConvSum * CDbl(TreeView2.Nodes(0).Nodes(counter).Text.Substring(TreeView2.Nodes(0).Nodes(counter).Text.IndexOf("0"), 5)), "0.000")) * 100) + vbCrLf
+                    header = header + Alt1 + ": " + CStr(CDbl(Format(ABCSum * CDbl(TreeView2.Nodes(0).Nodes(counter).Text.Substring(TreeView2.Nodes(0).Nodes(counter).Text.LastIndexOf("(") + 1, 5)), "0.000")) * 100) + vbTab
+                    header = header + Alt2 + ": " + CStr(CDbl(Format(ConvSum * CDbl(TreeView2.Nodes(0).Nodes(counter).Text.Substring(TreeView2.Nodes(0).Nodes(counter).Text.LastIndexOf("(") + 1, 5)), "0.000")) * 100) + vbCrLf
 
                 Next
                 header = header + vbCrLf + vbTab + vbTab + "--- Synthesized Criteria Weights ---" + vbCrLf + vbCrLf
                 For counter = 0 To TreeView2.Nodes(0).Nodes.Count - 1
 
-                    header = header + TreeView2.Nodes(0).Nodes(counter).Name + ": " + Format(CDbl(TreeView2.Nodes(0).Nodes(counter).Text.Substring(TreeView2.Nodes(0).Nodes(counter).Text.IndexOf("0"), 5)) * 100, "0.0") + "%" + vbCrLf
+                    header = header + TreeView2.Nodes(0).Nodes(counter).Name + ": " + Format(CDbl(TreeView2.Nodes(0).Nodes(counter).Text.Substring(TreeView2.Nodes(0).Nodes(counter).Text.LastIndexOf("(") + 1, 5)) * 100, "0.0") + "%" + vbCrLf
 
                 Next
 
@@ -1078,7 +1078,7 @@ Public Class FormMain
                 ' adds slices for all SubNodes
                 Dim slices(TreeView2.SelectedNode.GetNodeCount(False) - 1) As PieItem
                 For sc = 0 To TreeView2.SelectedNode.GetNodeCount(False) - 1
-                    slices(sc) = myPane.AddPieSlice(CDbl(TreeView2.SelectedNode.Nodes.Item(sc).Text.Substring(TreeView2.SelectedNode.Nodes.Item(sc).Text.IndexOf("0"), 5)), GetColor(sc), Color.White, 45, 0, Split(TreeView2.SelectedNode.Nodes.Item(sc).Text, "=")(0))
+                    slices(sc) = myPane.AddPieSlice(CDbl(TreeView2.SelectedNode.Nodes.Item(sc).Text.Substring(TreeView2.SelectedNode.Nodes.Item(sc).Text.LastIndexOf("(") + 1, 5)), GetColor(sc), Color.White, 45, 0, Split(TreeView2.SelectedNode.Nodes.Item(sc).Text, "=")(0))
                     slices(sc).LabelDetail.FontSpec.Size = 11
 
                 Next
@@ -1127,8 +1127,8 @@ Public Class FormMain
                 For loopvar = 0 To thenode.Nodes.Count - 1
                     ' Dataholder
                     BarDataList.Clear()
-                    BarDataList.Add(ABCSum * CDbl(thenode.Nodes(loopvar).Text.Substring(thenode.Nodes(loopvar).Text.IndexOf("0"), 5)), 1)
-                    BarDataList.Add(ConvSum * CDbl(thenode.Nodes(loopvar).Text.Substring(thenode.Nodes(loopvar).Text.IndexOf("0"), 5)), 2)
+                    BarDataList.Add(ABCSum * CDbl(thenode.Nodes(loopvar).Text.Substring(thenode.Nodes(loopvar).Text.LastIndexOf("(") + 1, 5)), 1)
+                    BarDataList.Add(ConvSum * CDbl(thenode.Nodes(loopvar).Text.Substring(thenode.Nodes(loopvar).Text.LastIndexOf("(") + 1, 5)), 2)
                     ' add the datalist to the bar draw
                     BarAllList.Add(New PointPairList(BarDataList))
                     BarNameList.Add(thenode.Nodes(loopvar).Name)
@@ -1146,8 +1146,8 @@ Public Class FormMain
                         For loopvar2 = 0 To thenode.Nodes.Count - 1
                             For loopvar3 = 0 To NodePlaceList.Count - 1
                                 If NodePlaceList.Item(loopvar3).name = thenode.Nodes(loopvar2).Name Then
-                                    arank = arank + (PrioritizeMatrix(ListToMatrix(RateList(loopvar3), thenode.Nodes(loopvar2))))(0) * CDbl(thenode.Nodes(loopvar2).Text.Substring(thenode.Nodes(loopvar2).Text.IndexOf("0"), 5))
-                                    brank = brank + (PrioritizeMatrix(ListToMatrix(RateList(loopvar3), thenode.Nodes(loopvar2))))(1) * CDbl(thenode.Nodes(loopvar2).Text.Substring(thenode.Nodes(loopvar2).Text.IndexOf("0"), 5))
+                                    arank = arank + (PrioritizeMatrix(ListToMatrix(RateList(loopvar3), thenode.Nodes(loopvar2))))(0) * CDbl(thenode.Nodes(loopvar2).Text.Substring(thenode.Nodes(loopvar2).Text.LastIndexOf("(") + 1, 5))
+                                    brank = brank + (PrioritizeMatrix(ListToMatrix(RateList(loopvar3), thenode.Nodes(loopvar2))))(1) * CDbl(thenode.Nodes(loopvar2).Text.Substring(thenode.Nodes(loopvar2).Text.LastIndexOf("(") + 1, 5))
                                 End If
                             Next
 
@@ -1162,8 +1162,8 @@ Public Class FormMain
                             ' Dataholder
                             BarDataList.Clear()
 
-                            BarDataList.Add((arank / overallrank) * CDbl(NodePlaceList(loopvar).Nodes(loopvar4).Text.Substring(NodePlaceList(loopvar).Nodes(loopvar4).Text.IndexOf("0"), 5)), 1)
-                            BarDataList.Add((brank / overallrank) * CDbl(NodePlaceList(loopvar).Nodes(loopvar4).Text.Substring(NodePlaceList(loopvar).Nodes(loopvar4).Text.IndexOf("0"), 5)), 2)
+                            BarDataList.Add((arank / overallrank) * CDbl(NodePlaceList(loopvar).Nodes(loopvar4).Text.Substring(NodePlaceList(loopvar).Nodes(loopvar4).Text.LastIndexOf("(") + 1, 5)), 1)
+                            BarDataList.Add((brank / overallrank) * CDbl(NodePlaceList(loopvar).Nodes(loopvar4).Text.Substring(NodePlaceList(loopvar).Nodes(loopvar4).Text.LastIndexOf("(") + 1, 5)), 2)
                             ' add the datalist to the bar draw
                             BarAllList.Add(New PointPairList(BarDataList))
                             BarNameList.Add(thenode.Nodes.Item(loopvar4).Name)

@@ -10,6 +10,21 @@ Public Class ProcessTests
             Assert.StartsWith(vbTab & vbTab & "--- Alternatives Utility [%] ---" & vbCrLf & vbCrLf & "ABC: 0.656" & vbCrLf & "Conventional: 0.344", f.TextBox3.Text)
             Assert.Contains("Cost: 62.3%" & vbCrLf & "Time: 13.8%" & vbCrLf & "Quality: 23.9%", f.TextBox3.Text)
         End Using
+        Dim file = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(file, "Stage 0" & vbCrLf & "Stage 1" & vbCrLf)
+        Using f = ShowMain()
+            Answer(Sub() f.Button5.PerformClick(), file)
+            OpenSurvey(f)
+            Survey(f, "Goal", "L3")
+            Survey(f, "Goal/Stage 0", "L5")
+            Survey(f, "Goal/Stage 1", "R7")
+            Assert.Empty(Answer(Sub() f.Button7.PerformClick()))
+            Assert.Contains("ABC: 0.656" & vbCrLf & "Conventional: 0.344", f.TextBox3.Text)
+            Assert.Contains("Stage 0: 75.0%" & vbCrLf & "Stage 1: 25.0%", f.TextBox3.Text)
+            f.TabControl1.SelectedTab = f.TabPage3
+            Assert.Equal({"Stage 0", "Stage 1"}, f.zg1.GraphPane.CurveList.Select(Function(c) c.Label.Text))
+            Assert.Equal({0.75, 0.25}, f.zg2.GraphPane.CurveList.Cast(Of ZedGraph.PieItem)().Select(Function(p) p.Value))
+        End Using
     End Sub
 
     <Fact>
