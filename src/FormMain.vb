@@ -213,7 +213,7 @@ Public Class FormMain
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
 
         ' Save Hierarchy
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then SaveFileDialog1.FileName = ""
         Dim filename As String
         Dim alp As Integer
         Dim bet As Integer
@@ -237,14 +237,13 @@ Public Class FormMain
         ' Load hierarchy button
         hierarchychanged = True
         Dim filename As String
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then OpenFileDialog1.FileName = ""
         filename = OpenFileDialog1.FileName
         If filename <> "" Then
             Load_Default(filename)
-
+            NodePlaceList.Clear()
+            RateList.Clear()
         End If
-        NodePlaceList.Clear()
-        RateList.Clear()
     End Sub
     Public Function MakeSurveyItem(ByVal left As String, ByVal right As String, ByVal place As Integer) As System.Windows.Forms.Panel
         Dim xpanel As Panel
@@ -1213,7 +1212,7 @@ Public Class FormMain
     Public Sub SaveStat()
 
 
-        SaveFileDialog1.ShowDialog()
+        If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then SaveFileDialog1.FileName = ""
         Dim placestring As String
         Dim alleadybai As Boolean
         placestring = SaveFileDialog1.FileName
@@ -1262,7 +1261,7 @@ Public Class FormMain
 
         Try
 
-            OpenFileDialog1.ShowDialog()
+            If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then OpenFileDialog1.FileName = ""
             Dim placestring As String
             placestring = OpenFileDialog1.FileName
             If placestring <> "" Then
@@ -1489,14 +1488,13 @@ Public Class FormMain
         ' Load hierarchy button
         hierarchychanged = True
         Dim filename As String
-        OpenFileDialog1.ShowDialog()
+        If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then OpenFileDialog1.FileName = ""
         filename = OpenFileDialog1.FileName
         If filename <> "" Then
             Load_Default(filename)
-
+            NodePlaceList.Clear()
+            RateList.Clear()
         End If
-        NodePlaceList.Clear()
-        RateList.Clear()
         TabControl1.SelectTab(0)
     End Sub
 

@@ -9,7 +9,8 @@ Friend Module Helpers
         Return f
     End Function
 
-    ' Runs a job; each modal dialog that it opens gets the next answer typed into its text box and is confirmed.
+    ' Runs a job; each modal dialog that it opens gets the next answer typed into its text box and is confirmed,
+    ' or is cancelled where that answer is Nothing.
     ' Returns what each dialog said: its caption, then its message or labels.
     Friend Function Answer(ByVal job As Action, ByVal ParamArray answers() As String) As List(Of String)
         Dim said As New List(Of String)
@@ -28,7 +29,7 @@ Friend Module Helpers
                     If TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown) Then c.Text = reply
                 Next
                 said.Add(text)
-                CType(dialog.AcceptButton, Button).PerformClick()
+                CType(If(reply Is Nothing, dialog.CancelButton, dialog.AcceptButton), Button).PerformClick()
                 t.Start()
             End Sub
         t.Start()

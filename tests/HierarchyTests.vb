@@ -59,10 +59,19 @@ Public Class HierarchyTests
             f.TreeView1.Nodes(0).Nodes(2).Nodes(1).Remove()
             Answer(Sub() f.Button4.PerformClick(), file)
             Assert.Equal("Cost, Direct Costs, Indirect Costs" & vbCrLf & "Time, Construction Time, Traffic Delay" & vbCrLf & "Quality, Durability" & vbCrLf, IO.File.ReadAllText(file))
+            f.TreeView1.Nodes(0).Nodes(2).Remove()
+            Answer(Sub() f.Button4.PerformClick(), CStr(Nothing))
+            Assert.EndsWith("Quality, Durability" & vbCrLf, IO.File.ReadAllText(file))
         End Using
         Using f = ShowMain()
             Answer(Sub() f.LoadHierarchyToolStripMenuItem.PerformClick(), file)
             Assert.Equal({"Durability"}, ChildTexts(Find(f.TreeView1, "Goal/Quality")))
+            OpenSurvey(f)
+            Survey(f, "Goal", "L3", "L5", "R3")
+            f.TabControl1.SelectedTab = f.TabPage1
+            Answer(Sub() f.Button5.PerformClick(), CStr(Nothing))
+            OpenSurvey(f)
+            Assert.Equal(Drawing.Color.Red, f.TreeView2.Nodes(0).ForeColor)
         End Using
     End Sub
 
