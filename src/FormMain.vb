@@ -1269,21 +1269,18 @@ Public Class FormMain
                 placestring = Strings.Left(placestring, placestring.Length - 1)
                 Load_Default(placestring + "I")
                 TabPage1.Refresh()
-                Dim pFS As FileStream = New FileStream(placestring + "P", FileMode.Open)
-                Dim pFS2 As FileStream = New FileStream(placestring + "R", FileMode.Open)
-                Dim pFormatter As BinaryFormatter = New BinaryFormatter
-                NodePlaceList = DirectCast(pFormatter.Deserialize(pFS), ArrayList)
-                For Each savednode As TreeNode In NodePlaceList
-                    savednode.Name = Split(savednode.Text, "=")(0)
-                Next
-                RateList = DirectCast(pFormatter.Deserialize(pFS2), ArrayList)
-
-                pFS.Close()
-                pFS2.Close()
+                Dim pFormatter As BinaryFormatter = New BinaryFormatter With {.Binder = New SessionBinder()}
+                Using pFS As FileStream = New FileStream(placestring + "P", FileMode.Open), pFS2 As FileStream = New FileStream(placestring + "R", FileMode.Open)
+                    NodePlaceList = DirectCast(pFormatter.Deserialize(pFS), ArrayList)
+                    For Each savednode As TreeNode In NodePlaceList
+                        savednode.Name = Split(savednode.Text, "=")(0)
+                    Next
+                    RateList = DirectCast(pFormatter.Deserialize(pFS2), ArrayList)
+                End Using
                 If My.Computer.FileSystem.FileExists(placestring + "D") Then
-                    Dim pFS3 As FileStream = New FileStream(placestring + "D", FileMode.Open)
-                    RadioButtonLists = DirectCast(pFormatter.Deserialize(pFS3), Hashtable)
-                    pFS3.Close()
+                    Using pFS3 As FileStream = New FileStream(placestring + "D", FileMode.Open)
+                        RadioButtonLists = DirectCast(pFormatter.Deserialize(pFS3), Hashtable)
+                    End Using
                 End If
                 GreenNode()
                 TreeView1.Nodes(0).Expand()

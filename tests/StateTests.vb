@@ -18,5 +18,12 @@ Public Class StateTests
             Assert.Contains("ABC: 0.656", before)
             Assert.Equal(before, f.TextBox3.Text)
         End Using
+        Using stream = IO.File.Create(state & "D")
+            Dim formatter As New Runtime.Serialization.Formatters.Binary.BinaryFormatter()
+            formatter.Serialize(stream, New Hashtable From {{"Goal", New Version(1, 0)}})
+        End Using
+        Using f = ShowMain()
+            Assert.Contains("Error: No saved state have been found with that name!", Answer(Sub() f.Button10.PerformClick(), state & "I"))
+        End Using
     End Sub
 End Class
