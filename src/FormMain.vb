@@ -900,7 +900,7 @@ Public Class FormMain
                 messagelabel.Text = "Process Complete"
                 TabPage2.Controls.Add(messagelabel)
             Catch ex As Exception
-
+                MsgBox(ex.Message, , "Error")
             End Try
 
         End If
