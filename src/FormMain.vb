@@ -356,7 +356,7 @@ Public Class FormMain
 
         Return xpanel
     End Function
-    Private Sub TabPage2_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.Selected
+    Private Sub TabControl1_Selected(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.Selected
         ' Enters the pairweise survey
         If TabControl1.SelectedTab IsNot TabPage2 Then Exit Sub
         Label1.Visible = True
