@@ -1214,31 +1214,31 @@ Public Class FormMain
 
         If SaveFileDialog1.ShowDialog() <> DialogResult.OK Then SaveFileDialog1.FileName = ""
         Dim placestring As String
-        Dim alleadybai As Boolean
+        Dim alreadyexists As Boolean
         placestring = SaveFileDialog1.FileName
         If placestring.LastIndexOf(".") >= 0 Then
             placestring = placestring.Substring(0, placestring.LastIndexOf("."))
         End If
-        alleadybai = My.Computer.FileSystem.FileExists(placestring)
+        alreadyexists = My.Computer.FileSystem.FileExists(placestring)
         If placestring <> "" Then
 
-            If alleadybai Then
+            If alreadyexists Then
                 placestring = placestring.Substring(0, placestring.Length - 1)
             End If
             My.Computer.FileSystem.WriteAllText(placestring + "I", "", False)
 
             'prints the files
-            Dim zeita As Integer
-            Dim zeitb As Integer
-            Dim zeitc As String
+            Dim alp As Integer
+            Dim bet As Integer
+            Dim currentstring As String
 
-            For zeita = 0 To TreeView1.Nodes(0).Nodes.Count - 1
-                zeitc = TreeView1.Nodes(0).Nodes(zeita).Text
-                For zeitb = 0 To TreeView1.Nodes(0).Nodes(zeita).Nodes.Count - 1
-                    zeitc = zeitc + ", " + TreeView1.Nodes(0).Nodes(zeita).Nodes(zeitb).Text
+            For alp = 0 To TreeView1.Nodes(0).Nodes.Count - 1
+                currentstring = TreeView1.Nodes(0).Nodes(alp).Text
+                For bet = 0 To TreeView1.Nodes(0).Nodes(alp).Nodes.Count - 1
+                    currentstring = currentstring + ", " + TreeView1.Nodes(0).Nodes(alp).Nodes(bet).Text
                 Next
-                zeitc = zeitc + vbCrLf
-                My.Computer.FileSystem.WriteAllText(placestring + "I", zeitc, True)
+                currentstring = currentstring + vbCrLf
+                My.Computer.FileSystem.WriteAllText(placestring + "I", currentstring, True)
             Next
 
             ' creates new file streams, a formatter, and serializes the object graph
@@ -1295,25 +1295,25 @@ Public Class FormMain
 
     End Sub
     Public Sub GreenNode()
-        'When we are sharew}ing a tree node...
+        'When we are sharing a tree node...
 
         Dim coun As Integer
-        Dim gder As Integer
-        Dim distance As Integer
+        Dim childindex As Integer
+        Dim placeindex As Integer
         For coun = 0 To NodePlaceList.Count - 1
             If TreeView2.Nodes.Find(NodePlaceList.Item(coun).name, True).Length > 0 Then
 
                 TreeView2.Nodes.Find(NodePlaceList.Item(coun).name, True)(0).ForeColor = Color.Red
                 Dim nmatrix As Double(,) = ListToMatrix(RateList(coun), TreeView2.Nodes.Find(NodePlaceList.Item(coun).name, True)(0))
                 Dim xpri As Double() = PrioritizeMatrix(nmatrix)
-                For gder = 0 To TreeView2.Nodes.Find(NodePlaceList.Item(coun).name, True)(0).Nodes.Count - 1
+                For childindex = 0 To TreeView2.Nodes.Find(NodePlaceList.Item(coun).name, True)(0).Nodes.Count - 1
 
-                    TreeView2.Nodes.Find(NodePlaceList.Item(coun).name, True)(0).Nodes(gder).Text = Split(TreeView2.Nodes.Find(NodePlaceList.Item(coun).name, True)(0).Nodes(gder).Text, "=")(0) + "=   (" + Format(xpri(gder), "0.000") + ")"
+                    TreeView2.Nodes.Find(NodePlaceList.Item(coun).name, True)(0).Nodes(childindex).Text = Split(TreeView2.Nodes.Find(NodePlaceList.Item(coun).name, True)(0).Nodes(childindex).Text, "=")(0) + "=   (" + Format(xpri(childindex), "0.000") + ")"
                     'loads the array list
-                    For distance = 0 To NodePlaceList.Count - 1
+                    For placeindex = 0 To NodePlaceList.Count - 1
 
-                        If TreeView2.Nodes.Find(NodePlaceList.Item(coun).name, True)(0).Nodes(gder).Name = NodePlaceList.Item(distance).name Then
-                            NodePlaceList(distance) = TreeView2.Nodes.Find(NodePlaceList.Item(coun).name, True)(0).Nodes(gder)
+                        If TreeView2.Nodes.Find(NodePlaceList.Item(coun).name, True)(0).Nodes(childindex).Name = NodePlaceList.Item(placeindex).name Then
+                            NodePlaceList(placeindex) = TreeView2.Nodes.Find(NodePlaceList.Item(coun).name, True)(0).Nodes(childindex)
                         End If
 
                     Next
