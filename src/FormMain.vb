@@ -170,13 +170,13 @@ Public Class FormMain
         ' Reads and splits the main tree
         Dim sr As StreamReader
         sr = File.OpenText(filename)
-        Dim shred As String
+        Dim textline As String
         Dim asplit() As String
         Dim parentnode As TreeNode
         Dim childnode As TreeNode
-        shred = sr.ReadLine
-        While shred <> vbNullString
-            asplit = Split(shred, ", ")
+        textline = sr.ReadLine
+        While textline <> vbNullString
+            asplit = Split(textline, ", ")
             parentnode = New TreeNode
             parentnode.Name = asplit(0)
             parentnode.Text = asplit(0)
@@ -192,7 +192,7 @@ Public Class FormMain
                 parentnode.Nodes.Add(childnode)
 
             Next
-            shred = sr.ReadLine
+            textline = sr.ReadLine
         End While
         sr.Close()
 
@@ -251,13 +251,13 @@ Public Class FormMain
         Dim xradio1, xradio2, xradio3, xradio4, xradio5, xradio6, xradio7, xradio8, xradio9 As RadioButton
         Dim xlabelright As System.Windows.Forms.Label
         Dim reference As Point
-        Dim maxrate As TextBox
+        Dim manualrate As TextBox
 
         xpanel = New Panel
         xlabelleft = New System.Windows.Forms.Label
         xlabelright = New System.Windows.Forms.Label
 
-        maxrate = New TextBox
+        manualrate = New TextBox
 
         ' First the location for the top panel
         xpanel.Size = New Size(TabPage1.Size.Width - 320, 60)
@@ -276,10 +276,10 @@ Public Class FormMain
         xlabelright.MaximumSize = New Size(150, 0)
         xlabelright.Location = New Point(reference.X + 240, reference.Y)
 
-        maxrate.Name = "ManualRate"
-        maxrate.Size = New System.Drawing.Size(50, 20)
-        maxrate.Location = New Point(reference.X + 400, reference.Y)
-        maxrate.MaxLength = 10
+        manualrate.Name = "ManualRate"
+        manualrate.Size = New System.Drawing.Size(50, 20)
+        manualrate.Location = New Point(reference.X + 400, reference.Y)
+        manualrate.MaxLength = 10
 
 
         xradio1 = New RadioButton
@@ -343,7 +343,7 @@ Public Class FormMain
 
         xpanel.Controls.Add(xlabelleft)
         xpanel.Controls.Add(xlabelright)
-        xpanel.Controls.Add(maxrate)
+        xpanel.Controls.Add(manualrate)
         xpanel.Controls.Add(xradio1)
         xpanel.Controls.Add(xradio6)
         xpanel.Controls.Add(xradio7)
@@ -388,18 +388,18 @@ Public Class FormMain
         hierarchychanged = False
         Dim i As Integer
         Dim j As Integer
-        Dim shred As String
+        Dim currentstring As String
         My.Computer.FileSystem.WriteAllText("temp.txt", "", False)
         For i = 0 To TreeView1.Nodes(0).Nodes.Count - 1
             If TreeView1.Nodes(0).Nodes(i).Checked Then
-                shred = TreeView1.Nodes(0).Nodes(i).Text
+                currentstring = TreeView1.Nodes(0).Nodes(i).Text
                 For j = 0 To TreeView1.Nodes(0).Nodes(i).Nodes.Count - 1
                     If TreeView1.Nodes(0).Nodes(i).Nodes(j).Checked Then
-                        shred = shred + ", " + TreeView1.Nodes(0).Nodes(i).Nodes(j).Text
+                        currentstring = currentstring + ", " + TreeView1.Nodes(0).Nodes(i).Nodes(j).Text
                     End If
                 Next
-                shred = shred + vbCrLf
-                My.Computer.FileSystem.WriteAllText("temp.txt", shred, True)
+                currentstring = currentstring + vbCrLf
+                My.Computer.FileSystem.WriteAllText("temp.txt", currentstring, True)
             End If
         Next
 
@@ -412,13 +412,13 @@ Public Class FormMain
         ' Reads and splits the main tree
         Dim sr As StreamReader
         sr = File.OpenText("temp.txt")
-        Dim shred2 As String
+        Dim textline As String
         Dim asplit() As String
         Dim parentnode As TreeNode
         Dim childnode As TreeNode
-        shred2 = sr.ReadLine
-        While shred2 <> vbNullString
-            asplit = Split(shred2, ", ")
+        textline = sr.ReadLine
+        While textline <> vbNullString
+            asplit = Split(textline, ", ")
             parentnode = New TreeNode
             parentnode.Name = asplit(0)
             parentnode.Text = asplit(0)
@@ -432,29 +432,29 @@ Public Class FormMain
                 parentnode.Nodes.Add(childnode)
 
             Next
-            shred2 = sr.ReadLine
+            textline = sr.ReadLine
         End While
         sr.Close()
         ' The removal of the parents
         If TreeView2.GetNodeCount(False) >= 1 Then
-            Dim removed As Boolean
+            Dim numtoremove As Boolean
             Dim rcounter As Integer
-            Dim ext As Integer
+            Dim placeindex As Integer
             For rcounter = 0 To TreeView2.Nodes(0).GetNodeCount(False) - 1
                 If TreeView2.Nodes(0).Nodes(rcounter).GetNodeCount(False) = 1 Then
-                    removed = False
-                    ext = 0
+                    numtoremove = False
+                    placeindex = 0
                     For j = 0 To NodePlaceList.Count - 1
                         If NodePlaceList.Item(j).name = TreeView2.Nodes(0).Nodes(rcounter).Nodes(0).Name Then
-                            ext = j
-                            removed = True
+                            placeindex = j
+                            numtoremove = True
                         End If
                     Next
 
-                    If removed = True Then
+                    If numtoremove = True Then
                         ' renews the list
-                        NodePlaceList.RemoveAt(ext)
-                        RateList.RemoveAt(ext)
+                        NodePlaceList.RemoveAt(placeindex)
+                        RateList.RemoveAt(placeindex)
 
                     End If
                     If RadioButtonLists.ContainsKey(TreeView2.Nodes(0).Nodes(rcounter).Name) Then
@@ -675,8 +675,8 @@ Public Class FormMain
             Dim singmatrix As Double(,)
             Dim weightvector As Double()
             Dim rowvector As Double()
-            Dim Eigen, querysum As Double
-            Dim GNSum As Double
+            Dim CI, columnsum As Double
+            Dim lambdamax As Double
             Dim CR As Double
             Dim q As Integer
             Dim j As Integer
@@ -702,22 +702,22 @@ Public Class FormMain
                 For q = 0 To singmatrix.GetLength(0) - 1
                     ' initialising the Row vectors
                     For j = 0 To singmatrix.GetLength(0) - 1
-                        querysum += singmatrix(j, q)
+                        columnsum += singmatrix(j, q)
                     Next
-                    rowvector(q) = querysum
-                    querysum = 0
+                    rowvector(q) = columnsum
+                    columnsum = 0
                 Next
                 ' The experimental Weighted sum vector
 
                 For j = 0 To rowvector.GetLength(0) - 1
-                    GNSum += rowvector(j) * weightvector(j)
+                    lambdamax += rowvector(j) * weightvector(j)
 
                 Next
-                Eigen = (GNSum - rowvector.GetLength(0)) / (rowvector.GetLength(0) - 1)
+                CI = (lambdamax - rowvector.GetLength(0)) / (rowvector.GetLength(0) - 1)
                 ' Calculation of the consistency ratio
                 If GetRI(rowvector.GetLength(0)) <> 0 Then
 
-                    CR = Eigen / GetRI(rowvector.GetLength(0))
+                    CR = CI / GetRI(rowvector.GetLength(0))
                 Else
                     CR = 0
                 End If
@@ -773,19 +773,19 @@ Public Class FormMain
     End Sub
     Public Function ListToMatrix(ByVal list As ArrayList, ByVal thenode As TreeNode) As Double(,)
 
-        Dim citer As Integer
+        Dim itemcount As Integer
         Dim listindex As Integer
         Dim loopvar As Integer
         Dim loopvar2 As Integer
-        citer = thenode.Nodes.Count
-        If citer = 0 Then
-            citer = 2
+        itemcount = thenode.Nodes.Count
+        If itemcount = 0 Then
+            itemcount = 2
         End If
-        Dim listmatrix(citer - 1, citer - 1) As Double
+        Dim listmatrix(itemcount - 1, itemcount - 1) As Double
 
-        For loopvar = 0 To citer - 1
+        For loopvar = 0 To itemcount - 1
 
-            For loopvar2 = 0 To citer - 1
+            For loopvar2 = 0 To itemcount - 1
                 If loopvar = loopvar2 Then
                     listmatrix(loopvar, loopvar2) = 1
                 ElseIf loopvar2 > loopvar Then
@@ -809,7 +809,7 @@ Public Class FormMain
     Public Function PrioritizeMatrix(ByVal matrix As Double(,)) As Double()
         Dim returnvector((matrix.GetLength(0) - 1)) As Double
 
-        Dim queue As Double
+        Dim sum As Double
         Dim transmat((matrix.GetLength(0) - 1), (matrix.GetLength(1) - 1)) As Double
         Dim loop1 As Integer
         Dim loop2 As Integer
@@ -820,22 +820,22 @@ Public Class FormMain
         For loop1 = 0 To matrix.GetLength(0) - 1
             For loop2 = 0 To matrix.GetLength(0) - 1
 
-                queue = queue + matrix(loop2, loop1)
+                sum = sum + matrix(loop2, loop1)
             Next
             For loop3 = 0 To matrix.GetLength(0) - 1
-                transmat(loop3, loop1) = matrix(loop3, loop1) / queue
+                transmat(loop3, loop1) = matrix(loop3, loop1) / sum
             Next
-            queue = 0
+            sum = 0
 
         Next
 
 
         For loop4 = 0 To matrix.GetLength(0) - 1
             For loop5 = 0 To matrix.GetLength(0) - 1
-                queue = queue + transmat(loop4, loop5)
+                sum = sum + transmat(loop4, loop5)
             Next
-            returnvector(loop4) = queue / (matrix.GetLength(0))
-            queue = 0
+            returnvector(loop4) = sum / (matrix.GetLength(0))
+            sum = 0
         Next
 
         Return returnvector
@@ -853,21 +853,21 @@ Public Class FormMain
             MsgBox("The survey list is not completed yet for the entier hierarchy. Please finish the pairwise comparisons first.", , "Error")
         Else
             Dim cycle As Integer
-            Dim SliceVar As TreeNode
+            Dim savednode As TreeNode
             Dim counter As Integer
             ABCSum = 0
             ConvSum = 0
             ' Loops trhough the NodePlaceList and calculates the sum of weights (sort of globalizes the parents weight)
             For cycle = 0 To NodePlaceList.Count - 1
-                SliceVar = NodePlaceList.Item(cycle)
+                savednode = NodePlaceList.Item(cycle)
                 ' If this node is the lowest in the tree
-                If SliceVar.GetNodeCount(True) = 0 Then
-                    If SliceVar.Level = 2 Then
-                        ABCSum = ABCSum + ((PrioritizeMatrix(ListToMatrix(RateList.Item(cycle), SliceVar)))(0)) * CDbl(SliceVar.Text.Substring(SliceVar.Text.LastIndexOf("(") + 1, 5)) * CDbl(SliceVar.Parent.Text.Substring(SliceVar.Parent.Text.LastIndexOf("(") + 1, 5))
-                        ConvSum = ConvSum + ((PrioritizeMatrix(ListToMatrix(RateList.Item(cycle), SliceVar)))(1)) * CDbl(SliceVar.Text.Substring(SliceVar.Text.LastIndexOf("(") + 1, 5)) * CDbl(SliceVar.Parent.Text.Substring(SliceVar.Parent.Text.LastIndexOf("(") + 1, 5))
-                    ElseIf SliceVar.Level = 1 Then
-                        ABCSum = ABCSum + ((PrioritizeMatrix(ListToMatrix(RateList.Item(cycle), SliceVar)))(0)) * CDbl(SliceVar.Text.Substring(SliceVar.Text.LastIndexOf("(") + 1, 5))
-                        ConvSum = ConvSum + ((PrioritizeMatrix(ListToMatrix(RateList.Item(cycle), SliceVar)))(1)) * CDbl(SliceVar.Text.Substring(SliceVar.Text.LastIndexOf("(") + 1, 5))
+                If savednode.GetNodeCount(True) = 0 Then
+                    If savednode.Level = 2 Then
+                        ABCSum = ABCSum + ((PrioritizeMatrix(ListToMatrix(RateList.Item(cycle), savednode)))(0)) * CDbl(savednode.Text.Substring(savednode.Text.LastIndexOf("(") + 1, 5)) * CDbl(savednode.Parent.Text.Substring(savednode.Parent.Text.LastIndexOf("(") + 1, 5))
+                        ConvSum = ConvSum + ((PrioritizeMatrix(ListToMatrix(RateList.Item(cycle), savednode)))(1)) * CDbl(savednode.Text.Substring(savednode.Text.LastIndexOf("(") + 1, 5)) * CDbl(savednode.Parent.Text.Substring(savednode.Parent.Text.LastIndexOf("(") + 1, 5))
+                    ElseIf savednode.Level = 1 Then
+                        ABCSum = ABCSum + ((PrioritizeMatrix(ListToMatrix(RateList.Item(cycle), savednode)))(0)) * CDbl(savednode.Text.Substring(savednode.Text.LastIndexOf("(") + 1, 5))
+                        ConvSum = ConvSum + ((PrioritizeMatrix(ListToMatrix(RateList.Item(cycle), savednode)))(1)) * CDbl(savednode.Text.Substring(savednode.Text.LastIndexOf("(") + 1, 5))
                     End If
 
                 End If
@@ -1360,7 +1360,6 @@ Public Class FormMain
 
         Dim cntr As Integer
         ' Uncheck a node
-        Dim templist2 As Boolean
         If TreeView1.SelectedNode.Checked = False Then
 
 
@@ -1417,7 +1416,7 @@ Public Class FormMain
             ' Re add the node if the parent has a list to it as well..
 
             counter = 0
-            templist2 = False
+            numtoremove = False
             If TreeView1.SelectedNode.Level > 0 Then
 
 
@@ -1426,7 +1425,7 @@ Public Class FormMain
 
                     If NodePlaceList.Item(cc).name = TreeView1.SelectedNode.Parent.Name Then
                         counter = cc
-                        templist2 = True
+                        numtoremove = True
                     End If
                     If RadioButtonLists.ContainsKey(TreeView1.SelectedNode.Parent.Name) Then
 
@@ -1434,7 +1433,7 @@ Public Class FormMain
                     End If
                 Next
 
-                If templist2 = True Then
+                If numtoremove = True Then
                     NodePlaceList.RemoveAt(counter)
                     RateList.RemoveAt(counter)
                 End If
@@ -1626,8 +1625,8 @@ Public Class FormMain
                 Dim singmatrix As Double(,)
                 Dim weightvector As Double()
                 Dim rowvector As Double()
-                Dim Eigen, querysum As Double
-                Dim GNSum As Double
+                Dim CI, columnsum As Double
+                Dim lambdamax As Double
                 Dim CR As Double
                 Dim q As Integer
                 Dim j As Integer
@@ -1652,22 +1651,22 @@ Public Class FormMain
                     For q = 0 To singmatrix.GetLength(0) - 1
                         ' initialising the Row vectors
                         For j = 0 To singmatrix.GetLength(0) - 1
-                            querysum += singmatrix(j, q)
+                            columnsum += singmatrix(j, q)
                         Next
-                        rowvector(q) = querysum
-                        querysum = 0
+                        rowvector(q) = columnsum
+                        columnsum = 0
                     Next
                     ' The experimental Weighted sum vector
 
                     For j = 0 To rowvector.GetLength(0) - 1
-                        GNSum += rowvector(j) * weightvector(j)
+                        lambdamax += rowvector(j) * weightvector(j)
 
                     Next
-                    Eigen = (GNSum - rowvector.GetLength(0)) / (rowvector.GetLength(0) - 1)
+                    CI = (lambdamax - rowvector.GetLength(0)) / (rowvector.GetLength(0) - 1)
                     ' Calculation of the consistency ratio
                     If GetRI(rowvector.GetLength(0)) <> 0 Then
 
-                        CR = Eigen / GetRI(rowvector.GetLength(0))
+                        CR = CI / GetRI(rowvector.GetLength(0))
                     Else
                         CR = 0
                     End If
