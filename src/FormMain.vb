@@ -973,9 +973,7 @@ Public Class FormMain
         zg2.GraphPane.GraphObjList.Clear()
         zg2.GraphPane.CurveList.Clear()
         Try
-            Dim theTree As TreeNode
-            theTree = TreeView2.Nodes(0)
-            TreeView2.SelectedNode = theTree
+            TreeView2.SelectedNode = TreeView2.Nodes(0)
             TreeView2.Nodes(0).Expand()
 
         Catch ex As Exception
@@ -1068,8 +1066,8 @@ Public Class FormMain
 
                 For finder = 0 To NodePlaceList.Count - 1
                     If TreeView2.SelectedNode.Name = NodePlaceList.Item(finder).name Then
-                        Dim lineItem1 As PieItem = myPane.AddPieSlice(PrioritizeMatrix(ListToMatrix(RateList.Item(finder), TreeView2.SelectedNode))(0), Color.Navy, Color.White, 45, 0, Alt1)
-                        Dim lineItem2 As PieItem = myPane.AddPieSlice(PrioritizeMatrix(ListToMatrix(RateList.Item(finder), TreeView2.SelectedNode))(1), Color.Purple, Color.White, 45, 0, Alt2)
+                        myPane.AddPieSlice(PrioritizeMatrix(ListToMatrix(RateList.Item(finder), TreeView2.SelectedNode))(0), Color.Navy, Color.White, 45, 0, Alt1)
+                        myPane.AddPieSlice(PrioritizeMatrix(ListToMatrix(RateList.Item(finder), TreeView2.SelectedNode))(1), Color.Purple, Color.White, 45, 0, Alt2)
 
                     End If
                 Next
@@ -1082,18 +1080,6 @@ Public Class FormMain
 
                 Next
             End If
-
-
-            Dim ppList As CurveList = myPane.CurveList
-
-            Dim total As Double = 0
-
-            For i As Integer = 0 To ppList.Count - 1
-
-                Dim pie As PieItem = CType(ppList(i), PieItem)
-                total += pie.Value
-
-            Next
         Catch ex As Exception
 
         End Try
@@ -1108,8 +1094,6 @@ Public Class FormMain
     Private Sub DrawPlots(ByRef thenode As TreeNode)
         Dim arank As Double
         Dim brank As Double
-        Dim list As New PointPairList
-        Dim list2 As New PointPairList
         BarAllList.Clear()
         BarNameList.Clear()
         arank = 0
